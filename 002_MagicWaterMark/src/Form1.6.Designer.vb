@@ -1,0 +1,50 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents RBcustomName As RadioButton
+    Friend WithEvents CBaddSuffixNumber As CheckBox
+    Friend WithEvents RBoriginalName As RadioButton
+    Friend WithEvents TBsuffix As TextBox
+    Friend WithEvents TBcustomName As TextBox
+    Friend WithEvents BtnCancelOptions As Button
+    Friend WithEvents BtnSaveOptions As Button
+    Friend WithEvents ListBoxInsets As ListBox
+    Friend WithEvents PnlCompleteFooterLeft As Panel
+    Friend WithEvents LblChangeViewedImage As Label
+    Friend WithEvents CBdisplaySaved As CheckBox
+    Friend WithEvents BtnPreviousCompleteCanvas As Button
+    Friend WithEvents BtnNextCompleteCanvas As Button
+    Friend WithEvents BtnSaveOneWaterMarkedImage As Button
+    Friend WithEvents SCntMain As SplitContainer
+    Friend WithEvents SCntLeft As SplitContainer
+    Friend WithEvents MenuStrip1 As MenuStrip
+    Friend WithEvents FileToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents OpenImagesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TextWMsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents WMImagesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MarkImagesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ErrorLogToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents RestartToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents OptionsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents OptionSettingsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ShowTipsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents VideoGuideToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FAQToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents BtnTest1 As Button
+    Friend WithEvents SCntLeftBottom As SplitContainer
+    Friend WithEvents TabControl1 As TabControl
+    Friend WithEvents Originals As TabPage
+    Friend WithEvents PnlTabControlOriginal As Panel
+    Friend WithEvents TextWM As TabPage
+    Friend WithEvents RBblackWhiteTextColor As RadioButton
+    Friend WithEvents LblSelectTxtWM As Label
+    Friend WithEvents LblTxtWMname As Label
+    Friend WithEvents CmbBxSavedTextWaterMarks As ComboBox
+    Friend WithEvents TBtextWMname As TextBox
+    Friend WithEvents RBfixedTextColor As RadioButton
+    Friend WithEvents LblTextTransparency As Label
+End Class
