@@ -11,7 +11,7 @@ Public Class Licensing
         Try
             sIDAddresses = getAllMacAddresses()
             sIDAddresses(5) = getHDID()
-            registeredVersion = getRegisteredVersion()
+            Globals.registeredVersion = getRegisteredVersion()
         Catch ex As Exception
             Errors.addError(ex)
         End Try
@@ -24,16 +24,16 @@ Public Class Licensing
             If targetVersion = workingVersions.Starter Then
                 Return sBuyURL & sVersionNames(workingVersions.Starter).ToLower
             ElseIf targetVersion = workingVersions.Basic Then
-                If registeredVersion = workingVersions.Starter Then Return sBuyURL & sVersionNames(upgradeOptions.StarterToBasic).ToLower
+                If Globals.registeredVersion = workingVersions.Starter Then Return sBuyURL & sVersionNames(upgradeOptions.StarterToBasic).ToLower
                 Return sBuyURL & sVersionNames(upgradeOptions.Basic).ToLower
             ElseIf targetVersion = workingVersions.Standard Then
-                If registeredVersion = workingVersions.Basic Then Return sBuyURL & sVersionNames(upgradeOptions.BasicToStandard).ToLower
-                If registeredVersion = workingVersions.Starter Then Return sBuyURL & sVersionNames(upgradeOptions.StarterToStandard).ToLower
+                If Globals.registeredVersion = workingVersions.Basic Then Return sBuyURL & sVersionNames(upgradeOptions.BasicToStandard).ToLower
+                If Globals.registeredVersion = workingVersions.Starter Then Return sBuyURL & sVersionNames(upgradeOptions.StarterToStandard).ToLower
                 Return sBuyURL & sVersionNames(upgradeOptions.Standard).ToLower
             ElseIf targetVersion = workingVersions.Premium Then
-                If registeredVersion = workingVersions.Standard Then Return sBuyURL & sVersionNames(upgradeOptions.StandardToPremium).ToLower
-                If registeredVersion = workingVersions.Basic Then Return sBuyURL & sVersionNames(upgradeOptions.BasicToPremium).ToLower
-                If registeredVersion = workingVersions.Starter Then Return sBuyURL & sVersionNames(upgradeOptions.StarterToPremium).ToLower
+                If Globals.registeredVersion = workingVersions.Standard Then Return sBuyURL & sVersionNames(upgradeOptions.StandardToPremium).ToLower
+                If Globals.registeredVersion = workingVersions.Basic Then Return sBuyURL & sVersionNames(upgradeOptions.BasicToPremium).ToLower
+                If Globals.registeredVersion = workingVersions.Starter Then Return sBuyURL & sVersionNames(upgradeOptions.StarterToPremium).ToLower
                 Return sBuyURL & sVersionNames(upgradeOptions.Premium).ToLower
             ElseIf targetVersion = workingVersions.Test Then
                 Return sBuyURL & sVersionNames(upgradeOptions.Test).ToLower
