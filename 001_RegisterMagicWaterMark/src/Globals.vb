@@ -1,4 +1,4 @@
-Module Globals
+Partial Module Globals
     Structure UpgradeVersions
         Dim Starter As String
         Dim StarterToBasic As String
@@ -89,6 +89,8 @@ Module Globals
     Private sCurrentUser As String = "HKEY_CURRENT_USER\SOFTWARE\"
     Private sAppName As String = My.Application.Info.ProductName.Replace("Register", "").Replace("-", "").Replace("'", "") & "\"
     Private sAppSubKey As String = "PelmeNix\" & sAppName
+    Public HKLMappKey As String = sLocalMachine & sAppSubKey
+    Public HKCUappKey As String = sCurrentUser & sAppSubKey
     Private sParameterSection As String = "$2pK7£"
     Private sParameterSeperators As String = "z&%45!"
     Public sIDAddresses() As String = {"-", "-", "-", "-", "-", "-"}

@@ -110,7 +110,7 @@ Public Class RegistryIO
         End Try
     End Function
     'assume that its already been opened for reads. then leave it ..do not close it only need to do that before exiting our
-    Private Function checkHKLMsubKeyExists(subKey As String) As Boolean
+    Public Function checkHKLMsubKeyExists(subKey As String) As Boolean
         Try
 
             ' Only whether the result is non-null matters here. The opened key is neither kept nor

@@ -58,6 +58,8 @@ Partial Public Class Form1
     ''' Runs start-up in a fixed order, because each step uses state that earlier steps set up.
     ''' </summary>
     Private Sub Form1_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        ' Shown comes again each time Visible turns True below (Mono); start-up runs once.
+        If ctrlInit IsNot Nothing Then Exit Sub
         Try
 
             Visible = False
@@ -66,9 +68,9 @@ Partial Public Class Form1
             Refresh()
 
             SelectVersion.Visible = False
-            ' Any result other than Continue closes the form before any controllers are created,
+            ' Any result other than OK closes the form before any controllers are created,
             ' so FormClosing finds instCtrl and txtCtrl still Nothing and skips saving.
-            If SelectVersion.ShowDialog <> DialogResult.Continue Then
+            If SelectVersion.ShowDialog <> DialogResult.OK Then
 
                 Me.Close()
                 Exit Sub
@@ -161,6 +163,12 @@ Partial Public Class Form1
         Errors.writeErrorLog()
         DialogResult = DialogResult.OK
 
+    End Sub
+
+    Private Sub InitialiseInstances()
+        arth = New Arithmetic
+        bmpFns = New BMfunctions
+        txtClr = New TextColor
     End Sub
 
     ''' <summary>

@@ -331,7 +331,7 @@ Public Class InsetControl
 
                         ' Form1 is topmost only while the message box is open.
                         Form1.TopMost = True
-                        MessageBox.Show(sMsg, "Too Many Images Selected", vbOKOnly, vbExclamation)
+                        MessageBox.Show(sMsg, "Too Many Images Selected", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Form1.TopMost = False
 
                         Exit For

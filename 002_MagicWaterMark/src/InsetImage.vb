@@ -510,7 +510,7 @@ Public Class InsetImage
                         If Corners <> 0 Then
                             ' Rounded corners apply only for these VersionToUse values; for any
                             ' other value the step is skipped without marking failure.
-                            If VersionToUse = versions.Standard Or VersionToUse = versions.StandardTrial Or VersionToUse = versions.Premium Or VersionToUse = versions.PremiumTrial Then
+                            If RunVersion.VersionToUse = RunVersion.versions.Standard Or RunVersion.VersionToUse = RunVersion.versions.StandardTrial Or RunVersion.VersionToUse = RunVersion.versions.Premium Or RunVersion.VersionToUse = RunVersion.versions.PremiumTrial Then
                                 If Not bmpFns.roundCorners(bmOriented, Corners) Then bSuccess = False
                             End If
                         End If

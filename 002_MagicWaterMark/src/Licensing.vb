@@ -261,13 +261,13 @@ Public Class Licensing
     Public Sub setRegisteredVersion(ByVal iRegistered As Integer)
         Try
             Select Case iRegistered
-                Case Is >= 32 : RegisteredVersion = versions.Premium
-                Case Is >= 16 : RegisteredVersion = versions.Standard
-                Case Is >= 4 : RegisteredVersion = versions.Basic
-                Case Is >= 1 : RegisteredVersion = versions.Starter
+                Case Is >= 32 : RunVersion.RegisteredVersion = RunVersion.versions.Premium
+                Case Is >= 16 : RunVersion.RegisteredVersion = RunVersion.versions.Standard
+                Case Is >= 4 : RunVersion.RegisteredVersion = RunVersion.versions.Basic
+                Case Is >= 1 : RunVersion.RegisteredVersion = RunVersion.versions.Starter
                 Case Else
-                    RegisteredVersion = versions.PremiumTrial
-                    RegisteredVersion = versions.Trial
+                    RunVersion.RegisteredVersion = RunVersion.versions.PremiumTrial
+                    RunVersion.RegisteredVersion = RunVersion.versions.Trial
             End Select
         Catch ex As Exception : Errors.addError(ex) : End Try
 

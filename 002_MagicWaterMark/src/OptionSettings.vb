@@ -152,12 +152,10 @@ Public Class OptionSettings
         Try
             Dim fbd As New FolderBrowserDialog
             fbd.Description = "Select Save Images Folder"
-            ' SelectedPath and InitialDirectory both start at the current save folder. That text
-            ' ends with a backslash, while the path the dialog returns does not.
+            ' The dialog starts at the current save folder. That text ends with a backslash, while
+            ' the path the dialog returns does not.
             fbd.SelectedPath = Form1.TBsaveFolder.Text
             fbd.ShowNewFolderButton = True
-            fbd.ShowHiddenFiles = False
-            fbd.InitialDirectory = Form1.TBsaveFolder.Text
             fbd.ShowNewFolderButton = True
 
             '20230707 version 1.2.0.0 add Controlled Folder Access

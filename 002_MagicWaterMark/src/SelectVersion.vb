@@ -4,16 +4,16 @@
 ''' shows only the trial options above it, while Premium holders skip the choice. The start button
 ''' writes RunVersion.VersionToUse, and FormClosing turns that value into watermark limits and the
 ''' main form's title, so VersionToUse must be set before the form closes. The upgrade button
-''' launches the registration app and closes with Abort instead of Continue.
+''' launches the registration app and closes with Abort instead of OK.
 ''' </summary>
 Public Class SelectVersion
     'to track the MagicWaterMark Version to run
     Dim lic As New Licensing
     ''' <summary>
-    ''' Result handed back on close; FormClosing copies it into DialogResult, so Continue holds
+    ''' Result handed back on close; FormClosing copies it into DialogResult, so OK holds
     ''' unless the upgrade path switches it to Abort.
     ''' </summary>
-    Dim dr As DialogResult = DialogResult.Continue
+    Dim dr As DialogResult = DialogResult.OK
 
     Private Sub SelectVersion_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' Offsets the window 50 right and 25 down from the main form, so Form1 must already be
@@ -126,7 +126,7 @@ Public Class SelectVersion
             ' Reached when only the registered-version button is checked.
             RunVersion.VersionToUse = RunVersion.RegisteredVersion
         End If
-        Me.DialogResult = DialogResult.Continue
+        Me.DialogResult = DialogResult.OK
         Me.Close()
 
     End Sub

@@ -1164,7 +1164,7 @@ Public Class TextElement
             End If
             ' The finished block is measured at the new font size. Its size and origin-centred
             ' location become FillTextRectangle.
-            szNew = bmpFns.getTextSizeF(getFillText, FontCalculated)
+            szNew = bmpFns.getTextSizeF(getFillText, FontCalculated, 0)
             szFillText = New Size(szNew.Width, szNew.Height)
             ' The integer division truncates toward zero. For example, a 3000x2000 block gets the
             ' location (-1500,-1000).
@@ -1202,7 +1202,7 @@ Public Class TextElement
         getFullTextLine = ""
         Try
             If arth.sizeValid(bmSize, MinimumImageSize) Then
-                Dim szFull As SizeF = bmpFns.getTextSizeF(sUnitText, FontCalculated)
+                Dim szFull As SizeF = bmpFns.getTextSizeF(sUnitText, FontCalculated, 0)
                 Dim iRepeatLine As Integer = dblMultiplier * bmSize.Width * 1 / szFull.Width
                 For n As Integer = 0 To iRepeatLine
                     getFullTextLine &= sUnitText
@@ -1230,7 +1230,7 @@ Public Class TextElement
             For n As Integer = 0 To 20
                 getFillTextFontSize = arth.clampDouble(getFillTextFontSize * dblFontChange, 0.01, 10000)
                 Dim fntWork As New Font(fntSample.FontFamily, getFillTextFontSize, fntSample.Style, GraphicsUnit.Point)
-                Dim sz As SizeF = bmpFns.getTextSizeF(sText, fntWork)
+                Dim sz As SizeF = bmpFns.getTextSizeF(sText, fntWork, 0)
                 If bTargetHeight Then
                     dblChange = sz.Height
                 Else

@@ -579,4 +579,9 @@ Partial Public Class Form1
         End Try
     End Sub
 
+    Public Sub RelativeProcessStart(sProcessString As String, Optional ByVal bAdmin As Boolean = False)
+        ' sProcessString begins with a backslash and is taken from the program's own folder.
+        ProcessStart(Application.StartupPath & sProcessString, bAdmin)
+    End Sub
+
 End Class
