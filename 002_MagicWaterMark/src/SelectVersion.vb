@@ -202,9 +202,8 @@ Public Class SelectVersion
         Dim processStartInfo As New ProcessStartInfo()
         Try
             ' Plain concatenation, so sProcessString must begin with a backslash: C:\App plus
-            ' \RegisterMWM\RegisterMagicWaterMark.exe. The base is the working directory, not
-            ' necessarily the executable's folder.
-            Dim sPath = Environment.CurrentDirectory + sProcessString
+            ' \RegisterMWM\RegisterMagicWaterMark.exe. The base is the program's own folder.
+            Dim sPath = My.Application.Info.DirectoryPath + sProcessString
             ProcessStart(sPath, bAdmin)
         Catch ex As Exception
             Errors.addError(ex)
