@@ -250,7 +250,7 @@ Public Class Form1
    Sub RelativeProcessStart(ByVal sProcessString As String, Optional ByVal bAdmin As Boolean = False)
       Dim pInfo As New ProcessStartInfo
       Try
-         Dim sRelative As String = Path.Combine(My.Application.Info.DirectoryPath, sProcessString)
+         Dim sRelative As String = Path.Combine(My.Application.Info.DirectoryPath, sProcessString.Replace("\"c, Path.DirectorySeparatorChar))
          ProcessStart(sRelative, bAdmin)
       Catch ex As Exception
          Globals.Errors.addError(ex)

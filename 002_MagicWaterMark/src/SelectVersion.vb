@@ -202,8 +202,9 @@ Public Class SelectVersion
         Dim processStartInfo As New ProcessStartInfo()
         Try
             ' Plain concatenation, so sProcessString must begin with a backslash: C:\App plus
-            ' \RegisterMWM\RegisterMagicWaterMark.exe. The base is the program's own folder.
-            Dim sPath = My.Application.Info.DirectoryPath + sProcessString
+            ' \RegisterMWM\RegisterMagicWaterMark.exe. The base is the program's own folder, and the
+            ' separators become this system's.
+            Dim sPath = (My.Application.Info.DirectoryPath + sProcessString).Replace("\"c, IO.Path.DirectorySeparatorChar)
             ProcessStart(sPath, bAdmin)
         Catch ex As Exception
             Errors.addError(ex)

@@ -581,7 +581,7 @@ Partial Public Class Form1
 
     Public Sub RelativeProcessStart(sProcessString As String, Optional ByVal bAdmin As Boolean = False)
         ' sProcessString begins with a backslash and is taken from the program's own folder.
-        ProcessStart(My.Application.Info.DirectoryPath & sProcessString, bAdmin)
+        ProcessStart((My.Application.Info.DirectoryPath & sProcessString).Replace("\"c, IO.Path.DirectorySeparatorChar), bAdmin)
     End Sub
 
 End Class

@@ -36,6 +36,7 @@ Public Module UI
                                For Each frm In Application.OpenForms.Cast(Of Form).ToList
                                    frm.Dispose()
                                Next
+                               MagicWaterMark.My.MyProject.Forms.SelectVersion = Nothing
                            End Try
                        End Sub)
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
