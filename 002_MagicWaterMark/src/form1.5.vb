@@ -90,6 +90,8 @@ Partial Public Class Form1
             If Not clr.rainbowBM(bm, sz, dblColourStart) Then Exit Sub
             ' Assigns the shared bmTitleRainbow bitmap as the panel background.
             pnl.BackgroundImage = bmTitleRainbow
+            ' The link pictures are spread across the strip.
+            ctrlInit.setURLlinkLocations(pnl.Width)
         Catch ex As Exception
             Errors.addError(ex)
         End Try

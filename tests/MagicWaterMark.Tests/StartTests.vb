@@ -66,3 +66,38 @@ Public Class StartTests
             End Sub)
     End Sub
 End Class
+
+Public Class WindowTests
+
+    <Fact>
+    Public Sub BrowseImagesFlashesUntilAPhotoIsLoaded()
+        Run(Sub()
+                Dim frm = StartMain()
+                Dim colours As New HashSet(Of Color)
+                Dim deadline = Now.AddSeconds(2)
+                Pump(Function()
+                         colours.Add(frm.BtnBrowseTextOriginals.BackColor)
+                         Return Now > deadline
+                     End Function)
+                Assert.True(colours.Count >= 2, "the button should flash")
+                Drop(frm.LstBxFileNames, Photo())
+                Pump(Function() Not frm.Timer1.Enabled)
+                Assert.Equal(Color.FromArgb(192, 255, 192), frm.BtnBrowseTextOriginals.BackColor)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ResizingRebuildsTheCanvasAndTheTitleStrip()
+        Run(Sub()
+                Dim frm = StartMain()
+                Drop(frm.LstBxFileNames, Photo())
+                Dim canvasBefore = frm.cnvsCtrl.BlankCanvasSize
+                frm.Size = New Size(frm.Width + 300, frm.Height + 200)
+                Application.DoEvents()
+                Assert.NotEqual(canvasBefore, frm.cnvsCtrl.BlankCanvasSize)
+                Dim strip = frm.SCntRight.Panel1
+                Assert.Equal(strip.Width, strip.BackgroundImage.Width)
+                Assert.Equal(15 + 6 * CInt(strip.Width * 0.14198782961460446), frm.PB7.Left)
+            End Sub)
+    End Sub
+End Class
