@@ -438,6 +438,7 @@ Public Class CompletedControl
                         Next
                     End If
                 Next
+                PB.Image = bmResult
                 Return True
             End If
         Catch ex As Exception

@@ -444,7 +444,7 @@ Public Class ControlInitialisation
     ''' Starts the target only when the network reports available. Otherwise it shows an offline
     ''' message, or stays silent when bShowMsg is False.
     ''' </summary>
-    Private Sub OpenURL(sProcessString As String, Optional bAdmin As Boolean = False, Optional bShowMsg As Boolean = True)
+    Public Sub OpenURL(sProcessString As String, Optional bAdmin As Boolean = False, Optional bShowMsg As Boolean = True)
         If My.Computer.Network.IsAvailable Then
             ProcessStart(sProcessString, bAdmin)
         Else

@@ -306,6 +306,45 @@ Partial Public Class Form1
     Private Sub PBmainImage_MouseUp_1(sender As Object, e As MouseEventArgs) Handles PBmainImage.MouseUp
         mouseActions(e.Location, False, True)
     End Sub
+    Private Sub PBmainImage_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles PBmainImage.MouseDoubleClick
+        If Not (bFormShown And AppBusy = False) Then Exit Sub
+        ' Picks the watermark under the mouse, as the "Double-Click to Select" labels promise.
+        Select Case TabControl1.SelectedIndex
+            Case 1 : txtCtrl.SelectText(e.Location, bmPreparedCanvas.Size)
+            Case 2 : instCtrl.SelectInset(e.Location, bmPreparedCanvas.Size)
+        End Select
+    End Sub
+
+    Private Sub CBshowTextWM_CheckedChanged(sender As Object, e As EventArgs) Handles CBshowTextWM.CheckedChanged
+        ' Off the text tab there is no working text watermark (UnuseAllImageWMs clears the box).
+        If Not (bFormShown And AppBusy = False) OrElse txtCtrl.WorkingText < 0 Then Exit Sub
+        txtCtrl.txtElmt(txtCtrl.WorkingText).TE.CBShowTextWM = CBshowTextWM.Checked
+        CanvasChange()
+    End Sub
+
+    Private Sub UnuseAllImageWMsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UnuseAllImageWMsToolStripMenuItem.Click
+        If Not (bFormShown And AppBusy = False) Then Exit Sub
+        instCtrl.UnuseAllImageWMs()
+        CanvasChange()
+    End Sub
+
+    Private Sub UnuseAllTextWMsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UnuseAllTextWMsToolStripMenuItem.Click
+        If Not (bFormShown And AppBusy = False) Then Exit Sub
+        ' TextControl's twin of the image watermarks' UnuseAllImageWMs works on the text watermarks.
+        txtCtrl.UnuseAllImageWMs()
+        CanvasChange()
+    End Sub
+
+    Private Sub TabControl1_Selecting(sender As Object, e As TabControlCancelEventArgs) Handles TabControl1.Selecting
+        e.Cancel = bInhibitTabChange
+    End Sub
+
+    Private Sub LinkToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FAQToolStripMenuItem.Click, HelpToolStripMenuItem.Click, VideoGuideToolStripMenuItem.Click,
+            PB1.Click, PB2.Click, PB3.Click, PB4.Click, PB5.Click, PB6.Click, PB7.Click
+        ' Each link opens its page through the link forwarder, keyed by the control's own name.
+        If bFormShown Then ctrlInit.OpenURL(sForwarderURL & sender.Name)
+    End Sub
+
     Private Sub dragDropSelect(ByVal e As DragEventArgs)
         ' Drops load canvas images on tab 0 and watermark images on tab 2; on tabs 1 and 3 the
         ' drop is accepted by DragEnter but nothing happens.
