@@ -691,8 +691,8 @@ Public Class TextElement
                         GetTextColor = txtClr.GetTextContrastColor(clrBackGround)
                     Else
                         ' black / white only
-                        Dim clrBW As Color = txtClr.GetBlackWhiteCanvasColor(clrBackGround, CInt(TE.NUDtextBlackWhiteThreshold))
-                        GetTextColor = txtClr.GetTextContrastColor(clrBW, True)
+                        ' Already the text colour: black over a light background, white over a dark one.
+                        GetTextColor = txtClr.GetBlackWhiteCanvasColor(clrBackGround, CInt(TE.NUDtextBlackWhiteThreshold))
                     End If
                 End If
             End If '  arth.bmValidSize

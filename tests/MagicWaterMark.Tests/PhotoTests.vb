@@ -69,6 +69,22 @@ Public Class PhotoTests
     End Sub
 
     <Fact>
+    Public Sub DroppedPhotoIsTurnedAsItsCameraRecorded()
+        Run(Sub()
+                Dim frm = StartMain()
+                ' A 400x300 JPEG whose EXIF orientation (6) says: turn 90 degrees clockwise to view.
+                Dim file = Photo("turned.jpg", 400, 300)
+                Dim jpeg = IO.File.ReadAllBytes(file)
+                Dim exif As Byte() = {&HFF, &HE1, 0, 34, AscW("E"), AscW("x"), AscW("i"), AscW("f"), 0, 0,
+                                      AscW("I"), AscW("I"), 42, 0, 8, 0, 0, 0, 1, 0, &H12, 1, 3, 0, 1, 0, 0, 0, 6, 0, 0, 0, 0, 0, 0, 0}
+                IO.File.WriteAllBytes(file, jpeg.Take(2).Concat(exif).Concat(jpeg.Skip(2)).ToArray)
+                Drop(frm.LstBxFileNames, file)
+                frm.TabControl1.SelectedIndex = 3
+                Assert.Equal(New Size(300, 400), frm.PBmainImage.Image.Size)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub RemoveSelectedAndRemoveAll()
         Run(Sub()
                 Dim frm = StartMain()
