@@ -177,4 +177,29 @@ Public Class TextWatermarkTests
                 Assert.False(Where(frm, AddressOf IsRed).IsEmpty)
             End Sub)
     End Sub
+    <Fact>
+    Public Sub FontChosenInTheFontDialogDrawsTheText()
+        Run(Sub()
+                Dim frm = RedText()
+                frm.TabControl1.SelectedIndex = 3
+                Dim before = EventTests.Picture(frm)
+                frm.TabControl1.SelectedIndex = 1
+                Dim tmr As New Timer With {.Interval = 100}
+                AddHandler tmr.Tick, Sub()
+                                         Dim dlg = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Text = "Font")
+                                         If dlg Is Nothing Then Exit Sub
+                                         tmr.Stop()
+                                         Dim all = PhotoTests.AllControls(dlg)
+                                         all.OfType(Of ListBox).First(Function(l) l.Items.Contains("Italic")).SelectedItem = "Italic"
+                                         all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
+                                     End Sub
+                tmr.Start()
+                frm.BtnEditTextSampleFont.PerformClick()
+                tmr.Dispose()
+                Assert.True(frm.LblTextFontSample.Font.Italic)
+                Assert.True(frm.txtCtrl.txtElmt(0).TE.SampleFont.Italic)
+                frm.TabControl1.SelectedIndex = 3
+                Assert.True(EventTests.Differs(before, EventTests.Picture(frm)))
+            End Sub)
+    End Sub
 End Class

@@ -1,0 +1,142 @@
+Imports MagicWaterMark
+
+''' <summary>Image watermarks, designed on the Image WM tab and seen on the Mark Images tab.</summary>
+Public Class ImageWatermarkTests
+
+    ''' <summary>A white photo with a red 80x60 image watermark at 50% of the width, top left.</summary>
+    Friend Shared Function RedLogo(Optional choice As String = "RBPremiumTrial") As Form1
+        Dim frm = StartMain(choice)
+        Drop(frm.LstBxFileNames, Photo("white.png", 400, 300, Color.White))
+        frm.TabControl1.SelectedIndex = 2
+        Drop(frm.LstBxImageFileNames, Photo("logo.png", 80, 60, Color.Red))
+        frm.CmbBxImageHeightWidth.SelectedIndex = 0
+        frm.NUDimageSizePercent.Value = 50
+        frm.NUDimageTransparency.Value = 100
+        frm.RBimageLeft.Checked = True
+        frm.NUDimageLeft.Value = 0
+        frm.RBimageTopDown.Checked = True
+        frm.NUDimageTopDown.Value = 0
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub HalfWidthWatermarkCoversHalfThePhotoWhereTheControlsSay()
+        Run(Sub()
+                Dim frm = RedLogo()
+                Dim box = TextWatermarkTests.Where(frm, AddressOf TextWatermarkTests.IsRed)
+                Assert.InRange(box.Width, 190, 210)
+                Assert.InRange(box.Height, 140, 160)
+                Assert.InRange(box.Left, 0, 4)
+                frm.TabControl1.SelectedIndex = 2
+                frm.RBimageRight.Checked = True
+                frm.NUDimageRight.Value = 10
+                box = TextWatermarkTests.Where(frm, AddressOf TextWatermarkTests.IsRed)
+                Assert.InRange(box.Right, 352, 364)
+                frm.TabControl1.SelectedIndex = 2
+                frm.CmbBxImageHeightWidth.SelectedIndex = 1
+                frm.NUDimageSizePercent.Value = 20
+                Assert.InRange(TextWatermarkTests.Where(frm, AddressOf TextWatermarkTests.IsRed).Height, 55, 65)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TransparencyCornersAndRotationChangeTheWatermark()
+        Run(Sub()
+                Dim frm = RedLogo()
+                frm.NUDinsetRoundCorners.Value = 30
+                Dim box = TextWatermarkTests.Where(frm, AddressOf TextWatermarkTests.IsRed)
+                Dim bm = EventTests.Picture(frm)
+                Assert.False(TextWatermarkTests.IsRed(bm.GetPixel(box.Left + 1, box.Top + 1)), "the corner is rounded off")
+                Assert.True(TextWatermarkTests.IsRed(bm.GetPixel(box.Left + box.Width \ 2, box.Top + box.Height \ 2)))
+                frm.TabControl1.SelectedIndex = 2
+                frm.NUDinsetRoundCorners.Value = 0
+                frm.NUDimageDegrees.Value = 45
+                Dim turned = TextWatermarkTests.Where(frm, AddressOf TextWatermarkTests.IsRed)
+                Assert.True(turned.Height > box.Height * 1.2, "the turned watermark is taller")
+                frm.TabControl1.SelectedIndex = 2
+                frm.NUDimageDegrees.Value = 0
+                frm.NUDimageTransparency.Value = 30
+                Assert.True(TextWatermarkTests.Where(frm, AddressOf TextWatermarkTests.IsRed).IsEmpty)
+                Assert.False(TextWatermarkTests.Where(frm, Function(c) c.R > 200 AndAlso c.G > 100 AndAlso c.G < 220 AndAlso c.B < 220 AndAlso c.G = c.B).IsEmpty)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UseThisWatermarkAndRemoveTakeItOff()
+        Run(Sub()
+                Dim frm = RedLogo()
+                frm.CBincludeImageWM.Checked = False
+                Assert.True(TextWatermarkTests.Where(frm, AddressOf TextWatermarkTests.IsRed).IsEmpty)
+                frm.TabControl1.SelectedIndex = 2
+                frm.CBincludeImageWM.Checked = True
+                Assert.False(TextWatermarkTests.Where(frm, AddressOf TextWatermarkTests.IsRed).IsEmpty)
+                frm.TabControl1.SelectedIndex = 2
+                frm.BtnRemoveImageWM.PerformClick()
+                Assert.Equal(0, frm.LstBxImageFileNames.Items.Count)
+                Assert.True(TextWatermarkTests.Where(frm, AddressOf TextWatermarkTests.IsRed).IsEmpty)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BrowseAddsUpToTheEditionLimitAndTheListPicks()
+        Run(Sub()
+                Dim frm = StartMain("RBbasicTrial")
+                Drop(frm.LstBxFileNames, Photo())
+                frm.TabControl1.SelectedIndex = 2
+                Dim files = {Photo("one.png", 50, 50, Color.Red), Photo("two.png", 50, 50, Color.Blue)}
+                Dim tmr As New Timer With {.Interval = 100}
+                AddHandler tmr.Tick, Sub()
+                                         Dim dlg = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "Select Image File(s) to be Water-Marked")
+                                         If dlg Is Nothing Then Exit Sub
+                                         tmr.Stop()
+                                         Dim all = PhotoTests.AllControls(dlg)
+                                         all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = """" & files(0) & """ """ & files(1) & """"
+                                         all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                                     End Sub
+                tmr.Start()
+                Using answers As New Answerer()
+                    frm.BtnBrowseImageWaterMark.PerformClick()
+                    Assert.Contains(answers.Seen, Function(s) s.StartsWith("Too Many Images Selected"))
+                End Using
+                tmr.Dispose()
+                Assert.Equal({files(0)}, frm.LstBxImageFileNames.Items.Cast(Of String).ToArray)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PickingAWatermarkInTheListShowsItsSettings()
+        Run(Sub()
+                Dim frm = StartMain("RBstandardTrial")
+                Drop(frm.LstBxFileNames, Photo())
+                frm.TabControl1.SelectedIndex = 2
+                Drop(frm.LstBxImageFileNames, Photo("one.png", 50, 50, Color.Red))
+                frm.NUDimageSizePercent.Value = 33
+                Drop(frm.LstBxImageFileNames, Photo("two.png", 50, 50, Color.Blue))
+                frm.NUDimageSizePercent.Value = 44
+                frm.LstBxImageFileNames.SelectedIndex = 0
+                Assert.Equal(33D, frm.NUDimageSizePercent.Value)
+                frm.LstBxImageFileNames.SelectedIndex = 1
+                Assert.Equal(44D, frm.NUDimageSizePercent.Value)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DraggingMovesTheWatermark()
+        Run(Sub()
+                Dim frm = RedLogo()
+                frm.NUDimageSizePercent.Value = 20
+                Dim before = TextWatermarkTests.Where(frm, AddressOf TextWatermarkTests.IsRed)
+                frm.TabControl1.SelectedIndex = 2
+                Dim canvas = frm.PBmainImage.Image.Size
+                Dim scale = canvas.Width / 400
+                Dim dx = (frm.PBmainImage.Width - canvas.Width) \ 2, dy = (frm.PBmainImage.Height - canvas.Height) \ 2
+                Dim start As New Point(CInt((before.Left + 10) * scale) + dx, CInt((before.Top + 10) * scale) + dy)
+                For Each m In {("OnMouseDown", 0), ("OnMouseMove", 50), ("OnMouseUp", 50)}
+                    GetType(Control).GetMethod(m.Item1, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                        Invoke(frm.PBmainImage, {New MouseEventArgs(MouseButtons.Left, 1, start.X + m.Item2, start.Y + m.Item2, 0)})
+                Next
+                Dim after = TextWatermarkTests.Where(frm, AddressOf TextWatermarkTests.IsRed)
+                Assert.True(after.Left > before.Left + 25 AndAlso after.Top > before.Top + 25, "the watermark moved with the mouse")
+            End Sub)
+    End Sub
+End Class
