@@ -535,7 +535,8 @@ Public Class OptionSettings
             ' The extension is rebuilt as "." plus the original extension without its dot. A
             ' source with no extension therefore gives a name ending in a bare dot.
             sRet &= SuffixToAdd & "." & System.IO.Path.GetExtension(sOriginalFilename).Replace(".", "")
-
+            ' The image is written by a native save, so the path takes this system's separators.
+            sRet = sRet.Replace("\"c, System.IO.Path.DirectorySeparatorChar)
             If Not getUniqueFileName(sRet) Then
                 sRet = ""
             End If
@@ -553,7 +554,7 @@ Public Class OptionSettings
     Private Function getUniqueFileName(ByRef sFilePath As String, Optional bAllowErrorMessage As Boolean = True) As Boolean
         'TESTED? - not when >1 file already exists
         Try
-            Dim sSaveFolder As String = System.IO.Path.GetDirectoryName(sFilePath) & "\"
+            Dim sSaveFolder As String = System.IO.Path.GetDirectoryName(sFilePath) & System.IO.Path.DirectorySeparatorChar
             Dim sBaseFileName As String = System.IO.Path.GetFileNameWithoutExtension(sFilePath)
             Dim sFileExtension As String = System.IO.Path.GetExtension(sFilePath)
 
