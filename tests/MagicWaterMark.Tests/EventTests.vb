@@ -68,8 +68,7 @@ Public Class EventTests
                 Dim canvas = frm.PBmainImage.Image.Size
                 Dim pt As New Point(rect.X + rect.Width \ 2 + (frm.PBmainImage.Width - canvas.Width) \ 2,
                                     rect.Y + rect.Height \ 2 + (frm.PBmainImage.Height - canvas.Height) \ 2)
-                GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                    Invoke(frm.PBmainImage, {New MouseEventArgs(MouseButtons.Left, 2, pt.X, pt.Y, 0)})
+                Raise(frm.PBmainImage, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, pt.X, pt.Y, 0))
                 Assert.Equal(0, frm.txtCtrl.WorkingText)
             End Sub)
     End Sub
@@ -94,8 +93,7 @@ Public Class EventTests
                 For Each link As Object In {frm.FAQToolStripMenuItem, frm.HelpToolStripMenuItem, frm.VideoGuideToolStripMenuItem,
                                             frm.PB1, frm.PB2, frm.PB3, frm.PB4, frm.PB5, frm.PB6, frm.PB7}
                     Dim before = Globals.Errors.sLatestErrors
-                    If TypeOf link Is ToolStripItem Then link.PerformClick() Else GetType(Control).GetMethod("OnClick",
-                        Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(link, {EventArgs.Empty})
+                    Raise(link, "OnClick", EventArgs.Empty)
                     ' Mono cannot open an address here: the attempt to start it is logged.
                     Dim logged = Globals.Errors.sLatestErrors.Substring(0, Globals.Errors.sLatestErrors.Length - before.Length)
                     Assert.Contains("Process.StartWithShellExecuteEx", logged)

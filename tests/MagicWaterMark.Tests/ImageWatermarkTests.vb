@@ -84,21 +84,10 @@ Public Class ImageWatermarkTests
                 Drop(frm.LstBxFileNames, Photo())
                 frm.TabControl1.SelectedIndex = 2
                 Dim files = {Photo("one.png", 50, 50, Color.Red), Photo("two.png", 50, 50, Color.Blue)}
-                Dim tmr As New Timer With {.Interval = 100}
-                AddHandler tmr.Tick, Sub()
-                                         Dim dlg = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "Select Image File(s) to be Water-Marked")
-                                         If dlg Is Nothing Then Exit Sub
-                                         tmr.Stop()
-                                         Dim all = PhotoTests.AllControls(dlg)
-                                         all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = """" & files(0) & """ """ & files(1) & """"
-                                         all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
-                                     End Sub
-                tmr.Start()
-                Using answers As New Answerer()
+                Using answers As New Answerer(), chooser = ChooseFiles(files)
                     frm.BtnBrowseImageWaterMark.PerformClick()
                     Assert.Contains(answers.Seen, Function(s) s.StartsWith("Too Many Images Selected"))
                 End Using
-                tmr.Dispose()
                 Assert.Equal({files(0)}, frm.LstBxImageFileNames.Items.Cast(Of String).ToArray)
             End Sub)
     End Sub
@@ -127,14 +116,7 @@ Public Class ImageWatermarkTests
                 frm.NUDimageSizePercent.Value = 20
                 Dim before = TextWatermarkTests.Where(frm, AddressOf TextWatermarkTests.IsRed)
                 frm.TabControl1.SelectedIndex = 2
-                Dim canvas = frm.PBmainImage.Image.Size
-                Dim scale = canvas.Width / 400
-                Dim dx = (frm.PBmainImage.Width - canvas.Width) \ 2, dy = (frm.PBmainImage.Height - canvas.Height) \ 2
-                Dim start As New Point(CInt((before.Left + 10) * scale) + dx, CInt((before.Top + 10) * scale) + dy)
-                For Each m In {("OnMouseDown", 0), ("OnMouseMove", 50), ("OnMouseUp", 50)}
-                    GetType(Control).GetMethod(m.Item1, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                        Invoke(frm.PBmainImage, {New MouseEventArgs(MouseButtons.Left, 1, start.X + m.Item2, start.Y + m.Item2, 0)})
-                Next
+                DragOnPicture(frm, New Point(before.Left + 10, before.Top + 10), 400, New Size(50, 50))
                 Dim after = TextWatermarkTests.Where(frm, AddressOf TextWatermarkTests.IsRed)
                 Assert.True(after.Left > before.Left + 25 AndAlso after.Top > before.Top + 25, "the watermark moved with the mouse")
             End Sub)

@@ -8,24 +8,33 @@ Public Module MainProgram
     ''' </summary>
     Public Function StartMain(Optional choice As String = "RBPremiumTrial", Optional inspect As Action(Of MagicWaterMark.SelectVersion) = Nothing) As MainForm
         Dim frm = MagicWaterMark.My.MyProject.Forms.Form1
-        Dim tmr As New Timer With {.Interval = 50}
-        AddHandler tmr.Tick, Sub()
-                                 Dim dlg = MagicWaterMark.My.MyProject.Forms.SelectVersion
-                                 If dlg.Visible Then
-                                     tmr.Stop()
-                                     If inspect IsNot Nothing Then inspect(dlg)
-                                     If dlg.Visible Then
-                                         CType(dlg.Controls.Find(choice, True)(0), RadioButton).Checked = True
-                                         dlg.BtnStartMagicWaterMark.PerformClick()
-                                     End If
-                                 End If
-                             End Sub
-        tmr.Start()
-        frm.Show()
-        Pump(Function() frm.bFormShown OrElse frm.IsDisposed OrElse Not frm.Visible)
-        tmr.Dispose()
+        Using WhenShown(Function(f) TypeOf f Is MagicWaterMark.SelectVersion AndAlso f.Visible,
+                        Sub(dlg As MagicWaterMark.SelectVersion)
+                            If inspect IsNot Nothing Then inspect(dlg)
+                            If dlg.Visible Then
+                                CType(dlg.Controls.Find(choice, True)(0), RadioButton).Checked = True
+                                dlg.BtnStartMagicWaterMark.PerformClick()
+                            End If
+                        End Sub, 50)
+            frm.Show()
+            Pump(Function() frm.bFormShown OrElse frm.IsDisposed OrElse Not frm.Visible)
+        End Using
         Return frm
     End Function
+
+    ''' <summary>
+    ''' Drags the mouse on the main picture from a point of the photo (of the given width) by an
+    ''' offset in screen pixels, as a user moving a watermark.
+    ''' </summary>
+    Public Sub DragOnPicture(frm As MainForm, photoPoint As Point, photoWidth As Integer, offset As Size)
+        Dim canvas = frm.PBmainImage.Image.Size
+        Dim scale = canvas.Width / photoWidth
+        Dim start As New Point(CInt(photoPoint.X * scale) + (frm.PBmainImage.Width - canvas.Width) \ 2,
+                               CInt(photoPoint.Y * scale) + (frm.PBmainImage.Height - canvas.Height) \ 2)
+        For Each m In {("OnMouseDown", Size.Empty), ("OnMouseMove", offset), ("OnMouseUp", offset)}
+            Raise(frm.PBmainImage, m.Item1, New MouseEventArgs(MouseButtons.Left, 1, start.X + m.Item2.Width, start.Y + m.Item2.Height, 0))
+        Next
+    End Sub
 
     ''' <summary>Closes the main window as a user does, answering the save prompt.</summary>
     Public Sub CloseMain(frm As MainForm, Optional answer As DialogResult = DialogResult.No)

@@ -12,7 +12,7 @@ Public Class MenuTests
                 Assert.True(frm.SCoptions.Visible)
                 frm.TBsaveFolder.Text = folder
                 Using SaveTests.ClickInDialog("OK")
-                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.LblChangeSaveFolder, {EventArgs.Empty})
+                    Raise(frm.LblChangeSaveFolder, "OnClick", EventArgs.Empty)
                 End Using
                 Assert.True(IO.Directory.Exists(folder), "the chosen folder is created")
                 frm.TBprefix.Text = "kept_"
@@ -86,17 +86,13 @@ Public Class MenuTests
         Run(Sub()
                 Dim frm = StartMain()
                 Dim shown As String = ""
-                Dim tmr As New Timer With {.Interval = 100}
-                AddHandler tmr.Tick, Sub()
-                                         Dim about = Application.OpenForms.OfType(Of AboutBox1).FirstOrDefault
-                                         If about Is Nothing Then Exit Sub
-                                         tmr.Stop()
-                                         shown = String.Join(" ", PhotoTests.AllControls(about).Select(Function(c) c.Text))
-                                         about.AcceptButton.PerformClick()
-                                     End Sub
-                tmr.Start()
-                frm.AboutToolStripMenuItem1.PerformClick()
-                tmr.Dispose()
+                Using WhenShown(Function(f) TypeOf f Is AboutBox1,
+                                Sub(about)
+                                    shown = String.Join(" ", AllControls(about).Select(Function(c) c.Text))
+                                    about.AcceptButton.PerformClick()
+                                End Sub)
+                    frm.AboutToolStripMenuItem1.PerformClick()
+                End Using
                 Assert.Contains("MagicWaterMark", shown)
                 Assert.Contains("Version " & GetType(Form1).Assembly.GetName.Version.ToString, shown)
             End Sub)

@@ -16,28 +16,15 @@ Public Class PhotoTests
                 Dim frm = StartMain()
                 Dim red = Photo("red.jpg", colour:=Color.Red)
                 Dim green = Photo("green.bmp", colour:=Color.Lime)
-                Dim tmr As New Timer With {.Interval = 100}
-                AddHandler tmr.Tick, Sub()
-                                         Dim dlg = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "Select Image File(s) to be Water-Marked")
-                                         If dlg Is Nothing Then Exit Sub
-                                         tmr.Stop()
-                                         Dim all = AllControls(dlg)
-                                         all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = """" & red & """ """ & green & """"
-                                         all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
-                                     End Sub
-                tmr.Start()
-                frm.BtnBrowseTextOriginals.PerformClick()
-                tmr.Dispose()
+                Using ChooseFiles(red, green)
+                    frm.BtnBrowseTextOriginals.PerformClick()
+                End Using
                 Assert.Equal({"red.jpg", "green.bmp"}, frm.LstBxFileNames.Items.Cast(Of String).ToArray)
                 Assert.True(frm.TabControl1.Enabled)
                 Dim shown = Middle(frm)
                 Assert.True(shown.G > 200 AndAlso shown.R < 50, "the last chosen photo is shown")
             End Sub)
     End Sub
-
-    Friend Shared Function AllControls(parent As Control) As IEnumerable(Of Control)
-        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
-    End Function
 
     <Fact>
     Public Sub NextPreviousAndTheListStepThroughThePhotos()

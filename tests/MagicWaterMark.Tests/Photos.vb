@@ -13,12 +13,21 @@ Public Module Photos
         Return file
     End Function
 
+    ''' <summary>Picks the files in the program's "Select Image File(s)" dialog and clicks Open.</summary>
+    Public Function ChooseFiles(ParamArray files As String()) As Timer
+        Return WhenShown(Function(f) f.Text = "Select Image File(s) to be Water-Marked",
+                         Sub(dlg)
+                             Dim all = AllControls(dlg)
+                             all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = String.Join(" ", files.Select(Function(f) """" & f & """"))
+                             all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                         End Sub)
+    End Function
+
     ''' <summary>Drops files on a control, as a user dragging them from a file manager.</summary>
     Public Sub Drop(target As Control, ParamArray files As String())
         Dim args As New DragEventArgs(New DataObject(DataFormats.FileDrop, files), 0, 10, 10, DragDropEffects.Copy, DragDropEffects.Copy)
-        For Each handler In {"OnDragEnter", "OnDragDrop"}
-            GetType(Control).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {args})
-        Next
+        Raise(target, "OnDragEnter", args)
+        Raise(target, "OnDragDrop", args)
         Application.DoEvents()
     End Sub
 End Module

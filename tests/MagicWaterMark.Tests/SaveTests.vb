@@ -5,18 +5,8 @@ Public Class SaveTests
 
     ''' <summary>Clicks the given button of the next modal dialog with that button (not a message box).</summary>
     Friend Shared Function ClickInDialog(button As String) As Timer
-        Dim tmr As New Timer With {.Interval = 100}
-        AddHandler tmr.Tick, Sub()
-                                 For Each dlg In Application.OpenForms.Cast(Of Form).ToList
-                                     If Not dlg.Modal OrElse dlg.GetType.Name = "MessageBoxForm" Then Continue For
-                                     Dim btn = PhotoTests.AllControls(dlg).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = button)
-                                     If btn Is Nothing Then Continue For
-                                     tmr.Stop()
-                                     btn.PerformClick()
-                                 Next
-                             End Sub
-        tmr.Start()
-        Return tmr
+        Dim find = Function(dlg As Form) AllControls(dlg).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = button)
+        Return WhenShown(Function(f) f.Modal AndAlso f.GetType.Name <> "MessageBoxForm" AndAlso find(f) IsNot Nothing, Sub(dlg) find(dlg).PerformClick())
     End Function
 
     ''' <summary>Chooses the save folder in the options panel, as a user does, and sets the naming.</summary>
@@ -26,7 +16,7 @@ Public Class SaveTests
         frm.OptionSettingsToolStripMenuItem.PerformClick()
         frm.TBsaveFolder.Text = folder
         Using ClickInDialog("OK")
-            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.LblChangeSaveFolder, {EventArgs.Empty})
+            Raise(frm.LblChangeSaveFolder, "OnClick", EventArgs.Empty)
         End Using
         frm.TBprefix.Text = prefix
         frm.TBsuffix.Text = suffix
@@ -90,17 +80,13 @@ Public Class SaveTests
                 frm.TabControl1.SelectedIndex = 3
                 frm.CBremoveOriginalOnceWaterMarked.Checked = True
                 Dim overlay As Rectangle = Rectangle.Empty
-                Dim tmr As New Timer With {.Interval = 100}
-                AddHandler tmr.Tick, Sub()
-                                         Dim trans = Application.OpenForms.OfType(Of TransparentForm).FirstOrDefault
-                                         If trans Is Nothing Then Exit Sub
-                                         tmr.Stop()
-                                         overlay = trans.Bounds
-                                         GetType(Form).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(trans, {EventArgs.Empty})
-                                     End Sub
-                tmr.Start()
-                frm.BtnSaveAllWaterMarkedImages.PerformClick()
-                tmr.Dispose()
+                Using WhenShown(Function(f) TypeOf f Is TransparentForm,
+                                Sub(trans)
+                                    overlay = trans.Bounds
+                                    Raise(trans, "OnClick", EventArgs.Empty)
+                                End Sub)
+                    frm.BtnSaveAllWaterMarkedImages.PerformClick()
+                End Using
                 Assert.Equal(frm.Bounds, overlay)
                 Assert.Equal(0, frm.LstBxFileNames.Items.Count)
                 For Each c In {("red", Color.Red), ("blue", Color.Blue), ("green", Color.Lime)}
@@ -119,16 +105,13 @@ Public Class SaveTests
                 Dim folder = SaveFolderChosen(frm)
                 frm.TabControl1.SelectedIndex = 3
                 Dim progress As String = ""
-                Dim tmr As New Timer With {.Interval = 10}
-                AddHandler tmr.Tick, Sub()
-                                         If Not frm.BtnCancelWaterMarking.Visible Then Exit Sub
-                                         tmr.Stop()
-                                         progress = frm.LblProgressMsg.Text
-                                         frm.BtnCancelWaterMarking.PerformClick()
-                                     End Sub
-                tmr.Start()
-                frm.BtnSaveAllWaterMarkedImages.PerformClick()
-                tmr.Dispose()
+                Using WhenShown(Function(f) f Is frm AndAlso frm.BtnCancelWaterMarking.Visible,
+                                Sub()
+                                    progress = frm.LblProgressMsg.Text
+                                    frm.BtnCancelWaterMarking.PerformClick()
+                                End Sub, 10)
+                    frm.BtnSaveAllWaterMarkedImages.PerformClick()
+                End Using
                 Assert.StartsWith("Image ", progress)
                 Assert.InRange(IO.Directory.GetFiles(folder).Length, 1, 5)
                 Assert.True(frm.BtnSaveAllWaterMarkedImages.Visible)

@@ -157,16 +157,7 @@ Public Class TextWatermarkTests
                 Dim frm = RedText()
                 Dim before = Where(frm, AddressOf IsRed)
                 frm.TabControl1.SelectedIndex = 1
-                Dim canvas = frm.PBmainImage.Image.Size
-                Dim dx = (frm.PBmainImage.Width - canvas.Width) \ 2, dy = (frm.PBmainImage.Height - canvas.Height) \ 2
-                Dim mouse = GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                Dim scale = canvas.Width / 400
-                Dim start As New Point(CInt((before.Left + 5) * scale) + dx, CInt((before.Top + 5) * scale) + dy)
-                mouse.Invoke(frm.PBmainImage, {New MouseEventArgs(MouseButtons.Left, 1, start.X, start.Y, 0)})
-                GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                    Invoke(frm.PBmainImage, {New MouseEventArgs(MouseButtons.Left, 0, start.X + 60, start.Y + 40, 0)})
-                GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                    Invoke(frm.PBmainImage, {New MouseEventArgs(MouseButtons.Left, 1, start.X + 60, start.Y + 40, 0)})
+                DragOnPicture(frm, New Point(before.Left + 5, before.Top + 5), 400, New Size(60, 40))
                 Dim after = Where(frm, AddressOf IsRed)
                 Assert.True(after.Left > before.Left + 20 AndAlso after.Top > before.Top + 15, "the text moved with the mouse")
 
@@ -184,18 +175,14 @@ Public Class TextWatermarkTests
                 frm.TabControl1.SelectedIndex = 3
                 Dim before = EventTests.Picture(frm)
                 frm.TabControl1.SelectedIndex = 1
-                Dim tmr As New Timer With {.Interval = 100}
-                AddHandler tmr.Tick, Sub()
-                                         Dim dlg = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Text = "Font")
-                                         If dlg Is Nothing Then Exit Sub
-                                         tmr.Stop()
-                                         Dim all = PhotoTests.AllControls(dlg)
-                                         all.OfType(Of ListBox).First(Function(l) l.Items.Contains("Italic")).SelectedItem = "Italic"
-                                         all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
-                                     End Sub
-                tmr.Start()
-                frm.BtnEditTextSampleFont.PerformClick()
-                tmr.Dispose()
+                Using WhenShown(Function(f) f.Modal AndAlso f.Text = "Font",
+                                Sub(dlg)
+                                    Dim all = AllControls(dlg)
+                                    all.OfType(Of ListBox).First(Function(l) l.Items.Contains("Italic")).SelectedItem = "Italic"
+                                    all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
+                                End Sub)
+                    frm.BtnEditTextSampleFont.PerformClick()
+                End Using
                 Assert.True(frm.LblTextFontSample.Font.Italic)
                 Assert.True(frm.txtCtrl.txtElmt(0).TE.SampleFont.Italic)
                 frm.TabControl1.SelectedIndex = 3

@@ -48,6 +48,32 @@ Public Module UI
         If IO.Directory.Exists(MagicWaterMark.Globals.LocalAppDataPath) Then IO.Directory.Delete(MagicWaterMark.Globals.LocalAppDataPath, True)
     End Sub
 
+    ''' <summary>Raises a control's event as the user's action does, through its protected On... method.</summary>
+    Public Sub Raise(target As Object, handler As String, args As EventArgs)
+        target.GetType.GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {args})
+    End Sub
+
+    ''' <summary>
+    ''' Acts once on the first open form that passes the test, as a user answering the window that
+    ''' the code under test waits on. Dispose it once that code has returned.
+    ''' </summary>
+    Public Function WhenShown(test As Func(Of Form, Boolean), act As Action(Of Form), Optional interval As Integer = 100) As Windows.Forms.Timer
+        Dim tmr As New Windows.Forms.Timer With {.Interval = interval}
+        AddHandler tmr.Tick, Sub()
+                                 Dim frm = Application.OpenForms.Cast(Of Form).FirstOrDefault(test)
+                                 If frm Is Nothing Then Exit Sub
+                                 tmr.Stop()
+                                 act(frm)
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
+
+    ''' <summary>Every control inside a form.</summary>
+    Public Function AllControls(parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
+
     ''' <summary>Lets the forms work until the condition holds.</summary>
     Public Sub Pump(condition As Func(Of Boolean), Optional seconds As Integer = 15)
         Dim deadline As Date = Now.AddSeconds(seconds)
