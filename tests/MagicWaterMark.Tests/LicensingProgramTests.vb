@@ -30,6 +30,25 @@ Public Class LicensingProgramTests
     End Sub
 
     <Fact>
+    Public Sub WithoutTheRightToWriteHKLMItRefusesAndCloses()
+        Run(Sub()
+                ' A file stands where the program's key would be made, so HKLM cannot be written.
+                Dim software = IO.Path.Combine(Environment.GetEnvironmentVariable("MONO_REGISTRY_PATH"), "LocalMachine", "software")
+                IO.File.WriteAllText(IO.Path.Combine(software, "pelmenix"), "")
+                Try
+                    Using answers As New Answerer()
+                        Dim frm = RegisterMagicWaterMark.My.MyProject.Forms.Form1
+                        frm.Show()
+                        Pump(Function() frm.IsDisposed OrElse Not frm.Visible)
+                        Assert.Contains(answers.Seen, Function(s) s.StartsWith("Only Administrators can Install Licenses"))
+                    End Using
+                Finally
+                    IO.File.Delete(IO.Path.Combine(software, "pelmenix"))
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub BuyButtonsGoToTheShopAndCompareComesBack()
         Run(Sub()
                 Dim frm = StartLicensing()
