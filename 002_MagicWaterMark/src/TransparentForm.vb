@@ -1,6 +1,7 @@
 ''' <summary>
 ''' The see-through overlay shown over Form1 once every photo is watermarked, while Form1's
-''' LblAllWaterMarked asks for a click; a click closes it.
+''' LblAllWaterMarked asks for a click; a click closes it. It shows what lies beneath it, so it is
+''' see-through whether or not the window system can blend windows.
 ''' </summary>
 Public Class TransparentForm
     Inherits Form
@@ -11,8 +12,14 @@ Public Class TransparentForm
         ShowInTaskbar = False
         Size = Form1Size
         Location = Form1Location
-        BackColor = Color.White
-        Opacity = 0.3
+    End Sub
+
+    Protected Overrides Sub OnLoad(e As EventArgs)
+        BackgroundImage = New Bitmap(Width, Height)
+        Using g = Graphics.FromImage(BackgroundImage)
+            g.CopyFromScreen(Location, Point.Empty, Size)
+        End Using
+        MyBase.OnLoad(e)
     End Sub
 
     Protected Overrides Sub OnClick(e As EventArgs)
