@@ -407,6 +407,15 @@ Public Class Form1
       BtnEnterLicense.Visible = True
    End Sub
 
+   ' Mono gives a menu item no shortcut set after the item joined its strip, as the designer does: hand it on here.
+   Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
+      If keyData = RegisterToolStripMenuItem.ShortcutKeys Then
+         RegisterToolStripMenuItem.PerformClick()
+         Return True
+      End If
+      Return MyBase.ProcessCmdKey(msg, keyData)
+   End Function
+
    Private Async Function InitializeBrowser() As Task
       Try
          ' Clean up any existing temp folder for WebView2

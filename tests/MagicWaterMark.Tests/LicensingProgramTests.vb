@@ -112,7 +112,9 @@ Public Class LicensingProgramTests
     Public Sub SuppliedLicenceCodeIsInstalledAndOtherTextFails()
         Run(Sub()
                 Dim frm = StartLicensing()
-                frm.RegisterToolStripMenuItem.PerformClick()
+                ' The Register menu is hidden: its shortcut Ctrl+Shift+R, through the form's own key handling, is the way in.
+                Dim processCmdKey = GetType(Form).GetMethod("ProcessCmdKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Assert.True(CBool(processCmdKey.Invoke(frm, New Object() {New Message(), Keys.Control Or Keys.Shift Or Keys.R})))
                 frm.BtnEnterLicense.PerformClick()
                 Assert.True(frm.PnlRegisterByText.Visible)
 
