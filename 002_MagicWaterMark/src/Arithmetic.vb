@@ -612,7 +612,7 @@ Public Class Arithmetic
                 Return "0;0"
             End If
             Dim shift As Integer = 0
-            Dim decAbs As Double = Math.Abs(CDbl(decValue))
+            Dim decAbs As Decimal = Math.Abs(decValue)
             ' Multiplies by 10 until no fraction remains. 1.25 becomes 12.5 and then 125, giving
             ' "125;2". A value that still has a fraction at the check made when i is 5 returns
             ' sDefault, so at most five decimal places are encoded.

@@ -577,8 +577,8 @@ errorRound:
     End Function
 
     ''' <summary>
-    ''' Each sum is rounded to Integer after its absolute value is taken: height = |h sin + w cos|
-    ''' and width = |w sin + h cos|. Example: 100x20 at 90 degrees gives width 100 and height 20.
+    ''' Each sum is rounded to Integer: height = |w sin| + |h cos| and width = |h sin| + |w cos|.
+    ''' Example: 100x20 at 90 degrees gives width 20 and height 100.
     ''' </summary>
     Public Function getRotatedSize(sz As Size, degrees As Decimal) As Size
         Dim rSz As Size = sz
@@ -586,8 +586,8 @@ errorRound:
             'Prepare the angle value in radians
             Dim angle As Double = degrees * (Math.PI / 180.0F)
             ' Calculate bitmap rotated size
-            Dim m_height As Integer = Math.Abs(sz.Height * Math.Sin(angle) + sz.Width * Math.Cos(angle))
-            Dim m_width As Integer = Math.Abs(sz.Width * Math.Sin(angle) + sz.Height * Math.Cos(angle))
+            Dim m_height As Integer = Math.Abs(sz.Width * Math.Sin(angle)) + Math.Abs(sz.Height * Math.Cos(angle))
+            Dim m_width As Integer = Math.Abs(sz.Height * Math.Sin(angle)) + Math.Abs(sz.Width * Math.Cos(angle))
             rSz = New Size(m_width, m_height)
         Catch ex As Exception
             Globals.Errors.addError(ex)
@@ -730,9 +730,9 @@ errorRound:
     ''' 200x100 box at (400,300) becomes 100x50 at (200,150). Returns the ratio on success and -1 on
     ''' failure. rectPB is written before the copy, so it changes even when -1 is returned.
     ''' </summary>
-    Public Function resizeRectFontBM(bmOriginal As Bitmap, rectOriginal As Rectangle, snglFontOriginal As Single, ByRef bmPB As Bitmap, ByRef rectPB As Rectangle, snglFontPB As Single, szContainer As Size) As Double
+    Public Function resizeRectFontBM(bmOriginal As Bitmap, rectOriginal As Rectangle, snglFontOriginal As Single, ByRef bmPB As Bitmap, ByRef rectPB As Rectangle, ByRef snglFontPB As Single, szContainer As Size) As Double
         Try
-            Dim sz As New Size(1, 1) : Dim dblRatio As Double = arth.getRatioBMs(bmOriginal.Size, sz)
+            Dim sz As Size = szContainer : Dim dblRatio As Double = arth.getRatioBMs(bmOriginal.Size, sz)
             snglFontPB = dblRatio * snglFontOriginal
             rectPB.Location = New Point(rectOriginal.X * dblRatio, rectOriginal.Y * dblRatio)
             rectPB.Size = New Size(rectOriginal.Width * dblRatio, rectOriginal.Height * dblRatio)

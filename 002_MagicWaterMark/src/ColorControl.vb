@@ -187,9 +187,9 @@ Public Class ColorControl
                 For y As Integer = 0 To iBitmapHeight - 1
                     'start each row at the correct place
                     iSkipped = iSkipPixels - iSkipped
-                    If iSkipped > iBitmapWidth Then
+                    If iSkipped >= iBitmapWidth Then
                         'skip the entire row
-                        iSkipped = iSkipped + iBitmapWidth
+                        iSkipped = iSkipPixels - (iSkipped - iBitmapWidth)
                         Continue For
                     End If
 
@@ -262,6 +262,7 @@ Public Class ColorControl
 
                 ' Height >> 1 is half the height, the vertical centre of the line.
                 g.DrawLine(p, i, sz.Height >> 1, i + 1, sz.Height >> 1)
+                p.Dispose()
 
                 'calculate new value
                 H += dblHue
@@ -435,9 +436,9 @@ Public Class ColorControl
                 For y = 0 To iBitmapHeight - 1
                     'start each row at the correct place
                     iSkipped = iSkipPixels - iSkipped
-                    If iSkipped > iBitmapWidth Then
+                    If iSkipped >= iBitmapWidth Then
                         'skip the entire row
-                        iSkipped = iSkipped + iBitmapWidth
+                        iSkipped = iSkipPixels - (iSkipped - iBitmapWidth)
                         Continue For
                     End If
 

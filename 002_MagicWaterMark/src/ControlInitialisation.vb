@@ -465,6 +465,7 @@ Public Class ControlInitialisation
             Dim process As New Process()
             process.StartInfo = startInfo
             process.Start()
+            process.Dispose()
         Catch ex As Exception
             Globals.Errors.addError(ex) : End Try
     End Sub

@@ -78,7 +78,7 @@ Public Class CorrectImageOrientation
             ' The original is disposed only after the transform has succeeded on the clone.
             bmIn.Dispose()
 
-            bmIn = bmTemp.Clone
+            bmIn = bmTemp
             bResult = True
 
         Catch ex As Exception

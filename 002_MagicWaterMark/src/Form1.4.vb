@@ -212,8 +212,7 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' With at least one file listed, the list fills the Originals tab, the guide labels hide and
-    ''' the tabs enable. With none, the list is the Originals size, placed 10 and 40 from the form's
-    ''' Location, with the guides shown and TabControl1 disabled.
+    ''' the tabs enable. With none, the list is the Originals size, placed at 10, 40 in the form, with the guides shown and TabControl1 disabled.
     ''' </summary>
     Private Sub sizeLocateLstBxFileNames()
         Try
@@ -227,7 +226,7 @@ Partial Public Class Form1
                 LstBxFileNames.Parent = Me
                 LstBxFileNames.Dock = DockStyle.None
                 LstBxFileNames.Size = Originals.Size
-                LstBxFileNames.Location = New Point(Me.Location.X + 10, Me.Location.Y + 40)
+                LstBxFileNames.Location = New Point(10, 40)
                 LblGuide1.Visible = True
                 LblImageDrag.Visible = True
                 TabControl1.Enabled = False

@@ -267,7 +267,7 @@ Public Class InsetControl
             BtnRemoveInset.Refresh()
 
 
-            Form1.ScntRightBottom.Enabled = (LstBoxInsets.Items.Count >= 1)
+            Form1.ScntRightBottom.Panel2.Enabled = (LstBoxInsets.Items.Count >= 1)
             Form1.ScntRightBottom.Refresh()
 
         Catch ex As Exception

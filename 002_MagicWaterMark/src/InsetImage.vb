@@ -676,7 +676,7 @@ Public Class InsetImage
         End Get
         Set(ByVal Value As Integer)
             ' The result stays within -90 to 90 degrees, and any change raises EditOrientation.
-            If Value < -91 Then
+            If Value < -90 Then
                 sAngle = "-90"
             ElseIf Value > 90 Then
                 sAngle = "90"

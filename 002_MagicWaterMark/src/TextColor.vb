@@ -10,12 +10,12 @@ Public Class TextColor
         ' transparent colour throws.
         Dim clrBack As Color = clr
 
-        ' The percentage is scaled by 0.255, so 100 becomes an alpha of about 26 and 50 gives
-        ' CInt(12.75) = 13. The red, green and blue channels are copied from clr unchanged.
+        ' The percentage is scaled by 2.55, so 100 becomes an alpha of 255 and 50 gives 127.
+        ' The red, green and blue channels are copied from clr unchanged.
         Try
 
             'Just to show an example of a transparent color
-            clrBack = Color.FromArgb(CInt(arth.clampDouble(dblTransparency, 0, 100) * 0.255), clr.R, clr.G, clr.B)
+            clrBack = Color.FromArgb(CInt(arth.clampDouble(dblTransparency, 0, 100) * 2.55), clr.R, clr.G, clr.B)
 
         Catch ex As Exception
             errors.addError(ex)
@@ -213,6 +213,7 @@ Public Class TextColor
                     rect.Height = bmCanvas.Height
                 End If
 
+                bmNew.Dispose()
                 bmNew = New Bitmap(rect.Width, rect.Height)
                 ' The source and destination rectangles are the same size, so DrawImage copies
                 ' pixels without scaling.
@@ -271,9 +272,9 @@ Public Class TextColor
                     ' 198. It ends at 200, resets iX to 0, and the next row starts at 2 again.
                     iX = iStep - iX
                     ' When the start column lies beyond the row, no pixel of this row is sampled,
-                    ' and iX grows by the width before the next row.
-                    If iX > iWidth Then
-                        iX = iX + iWidth
+                    ' and the next row starts the width nearer to it.
+                    If iX >= iWidth Then
+                        iX = iStep - (iX - iWidth)
                     Else
                         Do While iX < iWidth
                             clrPixel = bm.GetPixel(iX, y)

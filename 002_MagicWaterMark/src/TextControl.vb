@@ -509,9 +509,11 @@ Public Class TextControl
                 txtElmt(WorkingText).TE.SampleFont = fdFontDialog.Font.Clone
                 txtElmt(WorkingText).StringChanged(szCancas)
                 RaiseEvent NewText()                    'This will Mark the WorkingWatermark Changed
+                fdFontDialog.Dispose()
                 Return True
 
             End If
+            fdFontDialog.Dispose()
         Catch ex As Exception
             Errors.addError(ex)
         End Try

@@ -553,10 +553,10 @@ Public Class TextElement
             ' The form values are copied into TE strings only on request, so a caller can update
             ' the controls without changing the saved location.
             If bResaveToStrings Then getForm1LocationSelection()
-            AppBusy = False
         Catch ex As Exception
             Errors.addError(ex)
         End Try
+        AppBusy = False
     End Sub
     Private Function getXlocation() As Integer
         Try
@@ -758,12 +758,12 @@ Public Class TextElement
             Form1.RBtextDown.Checked = False
             Form1.RBtextCentreDown.Checked = False
             Form1.RBtextUp.Checked = False
-            ' "-1" on both sides selects centre. A positive left value selects Left; otherwise
+            ' "-1" on both sides selects centre. A left value of 0 or more selects Left; otherwise
             ' Right is selected with its value. Each value is clamped to its control's range by
             ' arth.clampNUDvalue, then copied back into TE.
             If NewTextLeft = -1 And NewTextRight = -1 Then
                 Form1.RBtextCentreAcross.Checked = True
-            ElseIf NewTextLeft > 0 Then
+            ElseIf NewTextLeft >= 0 Then
                 Form1.RBtextLeft.Checked = True
                 Form1.NUDTextLeft.Value = arth.clampNUDvalue(NewTextLeft, Form1.NUDTextLeft)
                 TE.NUDTextLeft = Form1.NUDTextLeft.Value
@@ -774,7 +774,7 @@ Public Class TextElement
             End If
             If NewTextDown = -1 And NewTextUp = -1 Then
                 Form1.RBtextCentreDown.Checked = True
-            ElseIf NewTextDown > 0 Then
+            ElseIf NewTextDown >= 0 Then
                 Form1.RBtextDown.Checked = True
                 Form1.NUDtextDown.Value = arth.clampNUDvalue(NewTextDown, Form1.NUDtextDown)
                 TE.NUDTextDown = Form1.NUDtextDown.Value
@@ -1224,13 +1224,14 @@ Public Class TextElement
             Dim dblFontChange As Double = 1
             Dim dblStepChange As Double = 1
             Dim dblChange As Double = 1
-            ' Each pass multiplies the current size by the running factor. The first pass is
+            ' Each pass multiplies the sample size by the running factor. The first pass is
             ' exact: starting at 14.25 and measuring 300 against a target of 900 gives a step of
             ' 3, so the next size is 42.75.
             For n As Integer = 0 To 20
-                getFillTextFontSize = arth.clampDouble(getFillTextFontSize * dblFontChange, 0.01, 10000)
+                getFillTextFontSize = arth.clampDouble(fntSample.Size * dblFontChange, 0.01, 10000)
                 Dim fntWork As New Font(fntSample.FontFamily, getFillTextFontSize, fntSample.Style, GraphicsUnit.Point)
                 Dim sz As SizeF = bmpFns.getTextSizeF(sText, fntWork, 0)
+                fntWork.Dispose()
                 If bTargetHeight Then
                     dblChange = sz.Height
                 Else
@@ -1242,7 +1243,6 @@ Public Class TextElement
                 ' of 1 or on the last pass (n = 20). Only then is TE.TextSize stored.
                 If dblStepChange > 0.99 And dblStepChange < 1.01 Or n = 20 Then
                     TE.TextSize = New Size(sz.Width, sz.Height)
-                    fntWork.Dispose()
                     Exit For
                 End If
             Next

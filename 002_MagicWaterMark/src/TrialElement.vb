@@ -245,10 +245,11 @@ failure:
 
             For i As Integer = 0 To 20
                 'scale the font size
-                sngSize = CSng(arth.clampDouble((sngSize * dblSizeScaleFactor), 0.01, 10000))
+                sngSize = CSng(arth.clampDouble((fntOriginal.Size * dblSizeScaleFactor), 0.01, 10000))
 
                 Dim fntTemp As New Font(fntOriginal.FontFamily, sngSize, fntOriginal.Style, GraphicsUnit.Pixel)
                 Dim sizeToUse As System.Drawing.SizeF = bmpFns.getTextSizeF(sText, fntTemp, 0)
+                fntTemp.Dispose()
 
                 If bTargetHeight Then
                     dblSizeToUse = CDbl(sizeToUse.Height)
@@ -264,7 +265,6 @@ failure:
                 ' the block size from that last measurement.
                 If dblScaleFactor > 0.99 And dblScaleFactor < 1.01 Or i = 20 Then
                     szFillText = New Size(CInt(sizeToUse.Width), CInt(sizeToUse.Height))
-                    fntTemp.Dispose()
                     Exit For
                 End If
             Next

@@ -83,6 +83,11 @@ Public Class ImageWatermarkTests
                 Dim frm = StartMain("RBbasicTrial")
                 Drop(frm.LstBxFileNames, Photo())
                 frm.TabControl1.SelectedIndex = 2
+                Using WhenShown(Function(f) f.Text = "Select Image File(s) to be Water-Marked",
+                                Sub(dlg) AllControls(dlg).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Cancel").PerformClick())
+                    frm.BtnBrowseImageWaterMark.PerformClick()
+                End Using
+                Assert.True(frm.ScntRightBottom.Panel1.Enabled, "a cancelled browse leaves the picture side usable")
                 Dim files = {Photo("one.png", 50, 50, Color.Red), Photo("two.png", 50, 50, Color.Blue)}
                 Using answers As New Answerer(), chooser = ChooseFiles(files)
                     frm.BtnBrowseImageWaterMark.PerformClick()

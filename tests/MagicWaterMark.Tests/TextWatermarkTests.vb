@@ -127,6 +127,7 @@ Public Class TextWatermarkTests
                 frm.CBTextFillWaterMark.Checked = True
                 Dim fill = Where(frm, AddressOf IsRed)
                 Assert.True(fill.Width > 300 AndAlso fill.Height > 200, "the text fills the photo")
+                Assert.InRange(frm.txtCtrl.txtElmt(0).TE.TextSize.Height, 261, 339)
             End Sub)
     End Sub
 
@@ -137,6 +138,8 @@ Public Class TextWatermarkTests
                 Drop(frm.LstBxFileNames, Photo())
                 frm.TabControl1.SelectedIndex = 1
                 frm.TBwaterMarkText.Text = "first"
+                frm.RBtextLeft.Checked = True
+                frm.NUDTextLeft.Value = 0
                 For i = 1 To 3
                     frm.BtnNewTextWM.PerformClick()
                 Next
@@ -144,6 +147,7 @@ Public Class TextWatermarkTests
                 frm.TBwaterMarkText.Text = "third"
                 frm.CmbBxSavedTextWaterMarks.SelectedIndex = 0
                 Assert.Equal("first", frm.TBwaterMarkText.Text)
+                Assert.True(frm.RBtextLeft.Checked, "a text at the left edge stays at the left")
                 frm.CmbBxSavedTextWaterMarks.SelectedIndex = 2
                 Assert.Equal("third", frm.TBwaterMarkText.Text)
                 frm.BtnDeleteTextWMfromList.PerformClick()
