@@ -126,7 +126,7 @@ Public Class Form1
             dest = "https://" & dest
          End If
          bWebView2Ready = False
-         WebView21.CoreWebView2.Navigate(dest)
+         WebView21.Source = New Uri(dest)
       End If
    End Sub
 
@@ -430,7 +430,8 @@ Public Class Form1
          Dim env As CoreWebView2Environment = Await CoreWebView2Environment.CreateAsync(Nothing, tempFolder)
          Await WebView21.EnsureCoreWebView2Async(env)
 
-      Catch
+      Catch ex As Exception
+         Globals.Errors.addError(ex)
       End Try
    End Function
 
