@@ -445,12 +445,12 @@ LableError:
     ''' <summary>
     ''' sngleTransparency is an opacity percentage. It is scaled by 0.01 into Matrix33, the alpha
     ''' multiplier of the colour matrix. So 100 keeps alpha as it is, 40 leaves each pixel with 40%
-    ''' of its former alpha, and 0 makes the image invisible. A value of exactly 1 returns at once
+    ''' of its former alpha, and 0 makes the image invisible. A value of exactly 100 returns at once
     ''' with the bitmap unchanged.
     ''' </summary>
     Public Function editBMtransparency(ByRef bm As Bitmap, sngleTransparency As Single) As Boolean
         Try
-            If sngleTransparency = 1 Then
+            If sngleTransparency = 100 Then
                 Return True
             End If
             If arth.bmValidSize(bm) Then
@@ -476,10 +476,10 @@ LableError:
                 g.DrawImage(bm2,
                     New Rectangle(0, 0, sz.Width, sz.Height),
                     0, 0, sz.Width, sz.Height, GraphicsUnit.Pixel, imgAttributes)
-                ' bm receives a clone of the result, so bmResult, bm2 and the Graphics can all be
-                ' released on the next line.
+                ' bm receives a clone of the result, so bmResult, bm2, the Graphics and the
+                ' attributes can all be released on the next line.
                 bm = bmResult.Clone
-                g.Dispose() : bm2.Dispose() : bmResult.Dispose()
+                g.Dispose() : bm2.Dispose() : bmResult.Dispose() : imgAttributes.Dispose()
                 Return True
             End If
         Catch ex As Exception
@@ -503,7 +503,7 @@ LableError:
             'Round corners
             If iCorners > 50 Then iCorners = 50
             Dim bmCorners As Bitmap = New Bitmap(1, 1)
-            If Not roundCorners(bmOriginal, bmCorners, decCornersPercent) Then GoTo errorRound
+            If Not roundCorners(bmOriginal, bmCorners, iCorners) Then GoTo errorRound
             bmOriginal.Dispose()
             bmOriginal = bmCorners.Clone
             bmCorners.Dispose()

@@ -300,7 +300,7 @@ Public Class ColorControl
                 '-------------------------
                 'Contrast is a change in hue of + 180 degrees
                 H = H + 180
-                If H > 359 Then H = H - 359
+                If H >= 360 Then H = H - 360
                 '------------------------- 
                 'just invert the luminosity
                 L = 1 - L
@@ -689,9 +689,9 @@ Public Class ColorControl
 
         'I assume that's what it should do
         If (hue > 360) Then
-            ' Only one turn of 360 is added or removed, so a hue is brought into range only from
-            ' -360 to 720.
-            hue -= 360
+            ' Every whole turn of 360 is removed from a hue above 360; a negative hue gets one turn
+            ' added, so it is brought into range from -360.
+            hue = hue Mod 360
         ElseIf (hue < 0) Then
             hue += 360
         End If

@@ -128,6 +128,7 @@ Public Class TextElement
     End Sub
     Public Sub Dispose()
         TE.Dispose()
+        If fntWorkingSize IsNot Nothing Then fntWorkingSize.Dispose()
     End Sub
     ''' <summary>
     ''' The full draw pipeline. The four reads run in this order because each one, when it acts,
