@@ -732,7 +732,7 @@ errorRound:
     ''' </summary>
     Public Function resizeRectFontBM(bmOriginal As Bitmap, rectOriginal As Rectangle, snglFontOriginal As Single, ByRef bmPB As Bitmap, ByRef rectPB As Rectangle, ByRef snglFontPB As Single, szContainer As Size) As Double
         Try
-            Dim sz As Size = szContainer : Dim dblRatio As Double = arth.getRatioBMs(bmOriginal.Size, sz)
+            Dim dblRatio As Double = arth.getRatioBMs(bmOriginal.Size, szContainer)
             snglFontPB = dblRatio * snglFontOriginal
             rectPB.Location = New Point(rectOriginal.X * dblRatio, rectOriginal.Y * dblRatio)
             rectPB.Size = New Size(rectOriginal.Width * dblRatio, rectOriginal.Height * dblRatio)
