@@ -54,10 +54,6 @@ Partial Public Class Form1
 #End Region
 
 
-#Region "Form1 - Loaded and shown"
-
-#End Region
-
     Public bApplicationRestart As Boolean = False
 
     ''' <summary>
@@ -81,23 +77,5 @@ Partial Public Class Form1
             MyBase.Dispose(disposing)
         End Try
     End Sub
-
-#Region "Form1 - Closing / restarting"
-
-
-#End Region
-
-#Region "Form1 - Form placement changing"
-
-#Region "Method: Form has resized, so reposition layout controls. / Form state change"
-
-#End Region
-
-#Region "Method: Reset form to a default state in case of prolems"
-
-#End Region
-
-
-#End Region
 
 End Class
