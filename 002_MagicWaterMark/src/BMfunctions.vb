@@ -112,7 +112,7 @@ Public Class BMfunctions
             Dim rect_OnImg As Rectangle = rectText
             Dim fnt_OnImg As Font = fntIn.Clone
             If angle = 0 Then
-                If Not addTextToBM(bm, sText_OnImg, clr, rect_OnImg, fnt_OnImg) Then GoTo LableError
+                If Not addTextToBM(bm, sText_OnImg, clr, rect_OnImg, fnt_OnImg) Then GoTo LabelError
                 fnt_OnImg.Dispose()
                 Return True
             Else
@@ -121,7 +121,7 @@ Public Class BMfunctions
                     Return True
                 End If
             End If
-LableError:
+LabelError:
             fnt_OnImg.Dispose()
         Catch ex As Exception
             Globals.Errors.addError(ex)

@@ -242,7 +242,7 @@ Public Class CanvasControl
   End Sub
   ''' <summary>
   ''' PBmain is cleared before removal so it never shows a picture that has left the list.
-  ''' visibilityUpdatel then resets labels and buttons, and calls clearAll when the list has become
+  ''' visibilityUpdate then resets labels and buttons, and calls clearAll when the list has become
   ''' empty.
   ''' </summary>
   Public Sub removeLBselected(Optional ByVal iSelected As Integer = -1)
@@ -250,7 +250,7 @@ Public Class CanvasControl
       PBmain.Image = Nothing
       PBmain.Refresh()
       rmvLBi.removeItemFromLinkedLists(lstBoxNames, lstBoxFiles, iSelected, True)
-      visibilityUpdatel()
+      visibilityUpdate()
     Catch ex As Exception
       Globals.Errors.addError(ex)
     End Try
@@ -259,11 +259,11 @@ Public Class CanvasControl
     Try
       PBmain.Image = Nothing
       PBmain.Refresh()
-      ' Both lists are emptied together so they keep equal lengths before visibilityUpdatel counts
+      ' Both lists are emptied together so they keep equal lengths before visibilityUpdate counts
       ' them.
       rmvLBi.clearListBoxItems(lstBoxFiles, False)
       rmvLBi.clearListBoxItems(lstBoxNames, True)
-      visibilityUpdatel()
+      visibilityUpdate()
     Catch ex As Exception
       Globals.Errors.addError(ex)
     End Try
@@ -312,7 +312,7 @@ Public Class CanvasControl
           Form1.TopMost = False
         End If
 
-        visibilityUpdatel()
+        visibilityUpdate()
         Form1.TabControl1.Enabled = True
         If bUpdateSelectedIndex Then
           lstBoxFiles.SelectedIndex = lstBoxFiles.Items.Count - 1
@@ -348,7 +348,7 @@ Public Class CanvasControl
   End Function
 
   '===========================================================================================
-  Private Sub visibilityUpdatel()
+  Private Sub visibilityUpdate()
     Try
       If Form1.TabControl1.SelectedIndex <> 3 Then
         '===============================================================================

@@ -373,7 +373,7 @@ Partial Public Class Form1
     End Sub
 
     'text degrees or size changed
-    Private Sub NUDtextDegrees_SelectedIndexChanged(sender As Object, e As EventArgs) Handles NUDtextDegrees.ValueChanged, NUDtextSizePercent.ValueChanged
+    Private Sub NUDtextDegrees_ValueChanged(sender As Object, e As EventArgs) Handles NUDtextDegrees.ValueChanged, NUDtextSizePercent.ValueChanged
         If Not (bFormShown And AppBusy = False) Then Exit Sub
         ' Passes the prepared canvas size so the text's size and rotation are worked out for that
         ' canvas.
@@ -472,7 +472,7 @@ Partial Public Class Form1
         End Select
 
     End Sub
-    Private Sub RBfixedTextColor_CheckedChanged_1(sender As Object, e As EventArgs) Handles RBfixedTextColor.CheckedChanged
+    Private Sub RBfixedTextColor_CheckedChanged(sender As Object, e As EventArgs) Handles RBfixedTextColor.CheckedChanged
         If Not (bFormShown) Then Exit Sub
         ' CheckedChanged fires for the option being cleared as well as the one being set; exiting
         ' when unchecked means only the newly selected colour mode writes its flags.
@@ -514,7 +514,7 @@ Partial Public Class Form1
         CanvasChange()
     End Sub
 
-    Private Sub CBoutlineText_CheckedChanged_1(sender As Object, e As EventArgs) Handles CBoutlineText.CheckedChanged
+    Private Sub CBoutlineText_CheckedChanged(sender As Object, e As EventArgs) Handles CBoutlineText.CheckedChanged
         If Not (bFormShown) Then Exit Sub
         PnlOutlineText.Visible = CBoutlineText.Checked
         ' Outline and fill are kept apart by disabling the fill box while outline is checked; the

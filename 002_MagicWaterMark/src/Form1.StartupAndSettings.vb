@@ -296,7 +296,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' After more photos are chosen, CanvasChange rebuilds the preview.
     ''' </summary>
-    Private Sub BtnBrowsOriginals_Click(sender As Object, e As EventArgs) Handles BtnBrowseTextOriginals.Click
+    Private Sub BtnBrowseTextOriginals_Click(sender As Object, e As EventArgs) Handles BtnBrowseTextOriginals.Click
         cnvsCtrl.selectMoreImages()
         CanvasChange()
     End Sub
@@ -317,7 +317,7 @@ Partial Public Class Form1
     ''' AppBusy blocks this while setForm1ColorValues loads values into these controls, so loading
     ''' never writes half-set values back into the element.
     ''' </summary>
-    Private Sub RBfixedTextColor_CheckedChanged(sender As Object, e As EventArgs) Handles PnlFixedTextColor.BackColorChanged, NUDTextOutlineCorners.ValueChanged, NUDtextBlackWhiteThreshold.ValueChanged
+    Private Sub TextColorSetting_Changed(sender As Object, e As EventArgs) Handles PnlFixedTextColor.BackColorChanged, NUDTextOutlineCorners.ValueChanged, NUDtextBlackWhiteThreshold.ValueChanged
         If bFormShown And Not AppBusy Then setForm1ColorControls()
     End Sub
 
@@ -392,7 +392,7 @@ Partial Public Class Form1
     ''' NUDTextOutlineCorners is also handled by the colour handler above, so one change to it runs
     ''' both handlers.
     ''' </summary>
-    Private Sub CBoutlineText_CheckedChanged(sender As Object, e As EventArgs) Handles NUDtextFillLineSpacing.ValueChanged, NUDTextFillRepeatLines.ValueChanged, NUDTextOutlineCorners.ValueChanged
+    Private Sub OutlineTextSetting_Changed(sender As Object, e As EventArgs) Handles NUDtextFillLineSpacing.ValueChanged, NUDTextFillRepeatLines.ValueChanged, NUDTextOutlineCorners.ValueChanged
         If bFormShown And Not AppBusy Then setForm1outlineTextControls()
     End Sub
     ''' <summary>
