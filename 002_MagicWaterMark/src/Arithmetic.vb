@@ -44,11 +44,11 @@ Public Class Arithmetic
             If sizeValid(szCanvas, MinimumImageSize) AndAlso sizeValid(szInset, MinimumImageSize) Then
 
                 'ensures that the width of the canvas > limiting image
-                Dim ratioW As Double = CDbl(szInset.Width / szCanvas.Width)
+                Dim ratioW As Double = szInset.Width / szCanvas.Width
                 ' Integer operands with / give a Double, so the ratios are not truncated. For
                 ' canvas 800x600 and inset 400x100, ratioW is 0.5 and ratioH about 0.167, so width
                 ' limits and True is returned; inset 100x300 gives 0.125 against 0.5, so False.
-                Dim ratioH As Double = CDbl(szInset.Height / szCanvas.Height)
+                Dim ratioH As Double = szInset.Height / szCanvas.Height
                 ' Equal ratios keep True, so a proportional inset counts as width limited.
                 If ratioH > ratioW Then retVal = False
             End If
@@ -320,8 +320,8 @@ Public Class Arithmetic
             ' scale up step is applied here. The two argument overload still enlarges a small
             ' image to the container.
             Dim szLarge As Size = getLargestSize(szContainer, szOriginal) 'scales szOriginal out to largest possible iniside szContainer bounds
-            Dim ratioW As Double = CDbl(szLarge.Width * (1.0R / szOriginal.Width))
-            Dim ratioH As Double = CDbl(szLarge.Height * (1.0R / szOriginal.Height))
+            Dim ratioW As Double = szLarge.Width * (1.0R / szOriginal.Width)
+            Dim ratioH As Double = szLarge.Height * (1.0R / szOriginal.Height)
             If ratioW < ratioH Then
                 Return ratioW
             Else

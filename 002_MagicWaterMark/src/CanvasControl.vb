@@ -162,8 +162,6 @@ Public Class CanvasControl
 
         PBmain.Refresh()
       End If
-      Dim bmm As Boolean = Form1.SCntRight.Visible
-      bmm = Form1.PnlPictureBox.Visible
       RaiseEvent CanvasChanged() 'Update the History Count
     Catch ex As Exception
       Globals.Errors.addError(ex)

@@ -1,7 +1,6 @@
 Imports System.Windows
 Imports System.Management
 Imports System.IO
-Imports MagicWaterMark.Functions
 Imports MagicWaterMark.Globals
 
 ''' <summary>

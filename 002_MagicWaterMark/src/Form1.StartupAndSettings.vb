@@ -50,8 +50,6 @@ Partial Public Class Form1
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Visible = False
         Text = "Magic WaterMark"
-        Dim sAppName = AppName
-        Dim sVersion = RunDetails
     End Sub
 
     ''' <summary>

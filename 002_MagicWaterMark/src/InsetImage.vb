@@ -428,10 +428,10 @@ Public Class InsetImage
             ' AppBusy stays raised while the controls are written, and it is lowered even after a
             ' caught error.
             AppBusy = True
-            Form1.NUDimageDegrees.Value = CInt(Angle)
-            Form1.NUDinsetRoundCorners.Value = CInt(Corners)
-            Form1.NUDimageSizePercent.Value = CInt(SizePercent)
-            Form1.NUDimageTransparency.Value = CInt(Transparency)
+            Form1.NUDimageDegrees.Value = Angle
+            Form1.NUDinsetRoundCorners.Value = Corners
+            Form1.NUDimageSizePercent.Value = SizePercent
+            Form1.NUDimageTransparency.Value = Transparency
             Form1.CmbBxImageHeightWidth.SelectedIndex = HeightWidth
             Form1.CBincludeImageWM.Checked = UseInset
         Catch ex As Exception
@@ -651,7 +651,6 @@ Public Class InsetImage
     Private Property HeightWidth() As Integer
         Get
             ' Throws on a non-numeric string; the setter only ever stores "0", "1" or "2".
-            Dim iTemp As Integer = CInt(sHeightWidth)
             Return CInt(sHeightWidth)
         End Get
         Set(ByVal Value As Integer)
@@ -667,11 +666,7 @@ Public Class InsetImage
     Private Property Angle() As Integer
         Get
             ' A non-numeric stored angle is reset to "0" before being returned.
-            If IsNumeric(sAngle) Then
-                Dim iTemp As Integer = CInt(sAngle)
-            Else
-                sAngle = "0"
-            End If
+            If Not IsNumeric(sAngle) Then sAngle = "0"
             Return CInt(sAngle)
         End Get
         Set(ByVal Value As Integer)
@@ -711,12 +706,7 @@ Public Class InsetImage
     Private Property SizePercent() As Integer
         Get
             ' A non-numeric stored value is reset to the default "25".
-            If IsNumeric(sSizePercent) Then
-                Dim iTemp As Integer = CInt(sSizePercent)
-            Else
-                sSizePercent = "25"
-            End If
-            Dim iTemp2 As Integer = CInt(sSizePercent)
+            If Not IsNumeric(sSizePercent) Then sSizePercent = "25"
             Return CInt(sSizePercent)
         End Get
         Set(ByVal Value As Integer)
@@ -736,12 +726,7 @@ Public Class InsetImage
     Private Property Transparency() As Integer
         Get
             ' A non-numeric stored value is reset to "100".
-            If IsNumeric(sTransparency) Then
-                Dim iTemp As Integer = CInt(sTransparency)
-            Else
-                sTransparency = "100"
-            End If
-            Dim iTemp2 As Integer = CInt(sTransparency)
+            If Not IsNumeric(sTransparency) Then sTransparency = "100"
             Return CInt(sTransparency)
         End Get
         Set(ByVal Value As Integer)
