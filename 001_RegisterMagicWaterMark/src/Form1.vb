@@ -25,7 +25,6 @@ Public Class Form1
    Dim bShowingTextLicense As Boolean = False
 
    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-      Dim sGlobalAppName = Globals.AppName
    End Sub
 
    Private Sub Form1_Shown(sender As Object, e As EventArgs) Handles Me.Shown
@@ -248,7 +247,6 @@ Public Class Form1
    End Sub
 
    Sub RelativeProcessStart(ByVal sProcessString As String, Optional ByVal bAdmin As Boolean = False)
-      Dim pInfo As New ProcessStartInfo
       Try
          Dim sRelative As String = Path.Combine(My.Application.Info.DirectoryPath, sProcessString.Replace("\"c, Path.DirectorySeparatorChar))
          ProcessStart(sRelative, bAdmin)
@@ -316,7 +314,7 @@ Public Class Form1
       End Try
    End Sub
 
-   Private Sub Button1_Click(sender As Object, e As EventArgs) Handles BtnReturnToMWM.Click
+   Private Sub BtnReturnToMWM_Click(sender As Object, e As EventArgs) Handles BtnReturnToMWM.Click
       Me.Close()
    End Sub
 
