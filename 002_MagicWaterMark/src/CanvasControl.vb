@@ -317,8 +317,6 @@ Public Class CanvasControl
           lstBoxNames.SelectedIndex = lstBoxNames.Items.Count - 1
           lstBoxNames.Refresh()
           RaiseEvent updateLstBxFileNames(False)
-          Dim i As Integer = lstBoxFiles.Items.Count
-          Dim j As Integer = lstBoxNames.Items.Count
         End If
       End If
     Catch ex As Exception

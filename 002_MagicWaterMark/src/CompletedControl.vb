@@ -365,7 +365,6 @@ Public Class CompletedControl
         End Try
     End Sub
     Public Sub RelativeProcessStart(sProcessString As String, Optional bAdmin As Boolean = False)
-        Dim sps As New ProcessStartInfo()
         Try
             ' No separator is inserted, so sProcessString must begin with one; for example,
             ' "C:\App" and "\help.pdf" give "C:\App\help.pdf".

@@ -470,7 +470,6 @@ Public Class ControlInitialisation
             Globals.Errors.addError(ex) : End Try
     End Sub
     Public Sub RelativeProcessStart(sProcessString As String, Optional bAdmin As Boolean = False)
-        Dim startInfo As New ProcessStartInfo()
         Try
             ' The path is joined to the working directory with no separator, so sProcessString
             ' must begin with a backslash, for example "\help.pdf". It is resolved against the

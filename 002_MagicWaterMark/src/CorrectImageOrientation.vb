@@ -40,8 +40,6 @@ Public Class CorrectImageOrientation
             ' The transform runs on a clone, so if RotateFlip throws, bmIn is still intact.
             Dim bmTemp As Bitmap = bmIn.Clone()
 
-            Dim idx As Integer = Array.IndexOf(bmTemp.PropertyIdList, OrientationId)
-
             Select Case ImageOrientation(bmTemp)
 
                 Case ExifOrientations.TopRight

@@ -256,7 +256,6 @@ Public Class ErrorLogs
 
         ''sProcessstring must be full path size and file specification
 
-        Dim info As New ProcessStartInfo
         Dim PathTemp As String
 
         Try

@@ -199,7 +199,6 @@ Public Class SelectVersion
         End Try
     End Sub
     Public Sub RelativeProcessStart(sProcessString As String, Optional bAdmin As Boolean = False)
-        Dim processStartInfo As New ProcessStartInfo()
         Try
             ' Plain concatenation, so sProcessString must begin with a backslash: C:\App plus
             ' \RegisterMWM\RegisterMagicWaterMark.exe. The base is the program's own folder, and the
